@@ -84,6 +84,14 @@ Public Class frmMain
     Public Const AOTYPE2 As String = "01C10001"
     Public Const AOTYPE3 As String = "02010001"
     Public Const AOTYPE4 As String = "02410001"
+    Public Const AOSCALE1 As String = "01840008"
+    Public Const AOSCALE2 As String = "01C40008"
+    Public Const AOSCALE3 As String = "02040008"
+    Public Const AOSCALE4 As String = "02440008"
+    Public Const AOVALUE1 As String = "018C0004"
+    Public Const AOVALUE2 As String = "01CC0004"
+    Public Const AOVALUE3 As String = "020C0004"
+    Public Const AOVALUE4 As String = "024C0004"
     Public Const PWMTYPE1 As String = "02800001"
     Public Const PWMTYPE2 As String = "02C00001"
     Public Const PWMTYPE3 As String = "03000001"
@@ -699,7 +707,7 @@ Public Class frmMain
     ''' Takes the first 8 hex characters, converts them to a float string and rounds to 3 decimals
     ''' for the control. Empty input becomes "00000000".
     ''' </summary>
-    Private Sub GetAoBurnoutVal(ByVal str As String, ByRef numer As NumericUpDown)
+    Friend Sub GetAoBurnoutVal(ByVal str As String, ByRef numer As NumericUpDown)
 
         Dim strResult As String = str
         If strResult = "" Then
@@ -999,7 +1007,7 @@ Public Class frmMain
     ''' <summary>
     ''' Produces the hex text of the control value as a single-precision float.
     ''' </summary>
-    Private Function GetBurnOutValue(ByRef numer As NumericUpDown) As String
+    Friend Function GetBurnOutValue(ByRef numer As NumericUpDown) As String
         Dim strResult As String = ""
         strResult = Convert.ToSingle(numer.Value).ToString
         strResult = wfunc.FloatToHexStr(strResult)
