@@ -1465,7 +1465,7 @@ Public Class frmMain
                     If TxtStation.Text.Length > 0 Then
                         If TxtStation.SelectionStart > 0 Then
                             Dim intRemoveCh As Integer = TxtStation.SelectionStart
-                            TxtStation.Text = TxtStation.Text.Remove(intRemoveCh - 1)
+                            TxtStation.Text = TxtStation.Text.Remove(intRemoveCh - 1, 1)
                             TxtStation.SelectionStart = intRemoveCh - 1
                         End If
                     End If

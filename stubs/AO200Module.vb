@@ -109,7 +109,7 @@ Public Class StandInModule
 
     Public Sub Remove()
         ClosePort()
-        Registry.LocalMachine.OpenSubKey(New AO200.PortConfig().UsbCfg.key1, True).DeleteSubKeyTree(instanceKey)
+        Registry.LocalMachine.OpenSubKey(New AO200.PortConfig().UsbCfg.key1, True).DeleteSubKeyTree(instanceKey, False)
         Dim serialComm As RegistryKey = Registry.LocalMachine.OpenSubKey("HARDWARE\DEVICEMAP\SERIALCOMM", True)
         serialComm.DeleteValue(serialCommName)
         serialComm.Close()
