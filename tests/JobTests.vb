@@ -224,6 +224,7 @@ Public Class JobTests
                        Dim test As frmAOTest = ui.OpenForm(Of frmAOTest)()
                        test.nudValue3.Value = 4.25D
                        test.btnOutput.PerformClick()
+                       Assert.True(modules.Received("WREG" & frmMain.AOVALUE3 & New functions.wisfuncs().FloatToHexStr("4.25")))
                        test.Close()
                        Assert.Equal(0, ui.frm.aoTestCnt)
 
