@@ -422,6 +422,7 @@ Public Class frmMain
 
         Catch EX As Exception
             MessageBox.Show("Error! Func OpenUSBPort : " & EX.Message, "Error! - " & ProgramName, MessageBoxButtons.OK)
+            If SerialPort1.IsOpen = True Then SerialPort1.Close()
             ShowTssl("Error! Function OpenPort." & EX.Message)
             Return False
         End Try
@@ -931,8 +932,8 @@ Public Class frmMain
 
 
     ''' <summary>
-    ''' Converts the two hex characters to decimal for display, so "0A" shows "10". getDeviceAddr
-    ''' reverses it.
+    ''' Shows the two hex characters as a hex number, the notation the station box takes, so "0A"
+    ''' shows "A". getDeviceAddr reverses it.
     ''' </summary>
     Private Function readDeviceAddr(ByVal str As String, ByRef txtb As TextBox) As String
         Const subStrSt As Integer = 14
@@ -947,7 +948,7 @@ Public Class frmMain
 
         Dim valHex As UInt16
         valHex = CType(Convert.ToInt16(strResult, 16), UInt16)
-        strResult = Convert.ToString(valHex)
+        strResult = Convert.ToString(valHex, 16).ToUpper
         txtb.Text = strResult
         Return strResult
     End Function
@@ -1122,12 +1123,11 @@ Public Class frmMain
 
 
     ''' <summary>
-    ''' Parses the text as decimal and writes it as upper-case hex padded to two characters, so "10"
-    ''' becomes "a" and then "0A". Non-decimal text throws, which WriteModule catches. Values above
-    ''' 255 give three characters, for example "256" gives "100".
+    ''' Parses the text as hex, the digits the station box takes, and writes it as upper-case hex
+    ''' padded to two characters, so "A" becomes "0A". Empty text throws, which WriteModule catches.
     ''' </summary>
     Private Function getDeviceAddr(ByRef txtb As TextBox) As String
-        Const strHex2bin As Integer = 10
+        Const strHex2bin As Integer = 16
         Dim valHex As UInt16
 
         Dim strResult As String = txtb.Text
@@ -1200,33 +1200,32 @@ Public Class frmMain
             WaitPort()
             '............................................................................................................................
             'Write Serial Information
-            While serialInformation.Length < 2
+            While serialInformation.Length < 128
                 serialInformation = serialInformation.Insert(serialInformation.Length, "0")
             End While
-            ' serialInformation still holds the block read by ReadModuleConfig. Fields are
-            ' inserted at their offsets in ascending order. Every Insert shifts the text after it,
-            ' so the order of these steps decides where each field lands.
+            ' serialInformation still holds the block read by ReadModuleConfig (0x40 bytes, 128 hex
+            ' digits). Each field replaces the two digits at its offset; the rest of the block stays.
             strmode = getBaudrate(CmbBaudrate)
-            serialInformation = serialInformation.Insert(0, strmode)
+            serialInformation = serialInformation.Remove(0, 2).Insert(0, strmode)
 
             strmode = getDataBit(CmbDataBit)
-            serialInformation = serialInformation.Insert(2, strmode)
+            serialInformation = serialInformation.Remove(2, 2).Insert(2, strmode)
 
             strmode = getParityBit(CmbParity)
-            serialInformation = serialInformation.Insert(4, strmode)
+            serialInformation = serialInformation.Remove(4, 2).Insert(4, strmode)
 
             strmode = getStopBit(CmbStopBit)
-            serialInformation = serialInformation.Insert(6, strmode)
+            serialInformation = serialInformation.Remove(6, 2).Insert(6, strmode)
 
 
             strmode = getProtocol(CmbProtocol)
-            serialInformation = serialInformation.Insert(12, strmode)
+            serialInformation = serialInformation.Remove(12, 2).Insert(12, strmode)
 
            strmode = getDeviceAddr(TxtStation)
-            serialInformation = serialInformation.Insert(14, strmode)
+            serialInformation = serialInformation.Remove(14, 2).Insert(14, strmode)
 
             strmode = getDeviceMode()
-            serialInformation = serialInformation.Insert(16, strmode)
+            serialInformation = serialInformation.Remove(16, 2).Insert(16, strmode)
 
             strTmp = "WREG" & "00400040" & serialInformation
             strTmp = SendCommand(strTmp, -1, -1)

@@ -81,7 +81,7 @@ Public Class JobTests
                        ui.Connect()
                        ui.frm.CmbBaudrate.Text = "19200"
                        ui.frm.cmbType3.Text = "mA"
-                       ui.frm.TxtStation.Text = "7"
+                       ui.frm.TxtStation.Text = "1A"
 
                        ui.Answer("Write Module", DialogResult.Cancel)
                        ui.frm.tsbWrite.PerformClick()
@@ -98,7 +98,7 @@ Public Class JobTests
                        ui.frm.tsbRead.PerformClick()
                        Assert.Equal("19200", ui.frm.CmbBaudrate.Text)
                        Assert.Equal("mA", ui.frm.cmbType3.Text)
-                       Assert.Equal("7", ui.frm.TxtStation.Text)
+                       Assert.Equal("1A", ui.frm.TxtStation.Text)
                    End Sub)
         End Using
     End Sub

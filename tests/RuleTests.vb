@@ -41,9 +41,9 @@ Public Class RuleTests
                    CheckTable(ui, "readStopBits", "getStopBit", frmMain.STOPBITST, f.CmbStopBit, {"00", "01"}, "1", "01")
                    CheckTable(ui, "readProtocol", "getProtocol", frmMain.PROTOCOLST, f.CmbProtocol, {"00", "01", "02"}, "ZALDEDOR ASCII", "00")
 
-                   ' The station goes as hex and shows in decimal.
+                   ' The station goes and shows as hex.
                    ui.Invoke("readDeviceAddr", Block(frmMain.DEVICEADDRST, "1F"), f.TxtStation)
-                   Assert.Equal("31", f.TxtStation.Text)
+                   Assert.Equal("1F", f.TxtStation.Text)
                    Assert.Equal("1F", ui.Invoke("getDeviceAddr", f.TxtStation))
                End Sub)
     End Sub
@@ -77,7 +77,7 @@ Public Class RuleTests
                        f.CmbParity.Text = "Even"
                        f.CmbStopBit.Text = "2"
                        f.CmbProtocol.Text = "MODBUS RTU"
-                       f.TxtStation.Text = "12"
+                       f.TxtStation.Text = "C"
                        Dim before As Integer = modules.Log.Count
                        Assert.True(CBool(ui.Invoke("WriteModule")))
 
@@ -85,6 +85,10 @@ Public Class RuleTests
                        Assert.Equal({"WREG" & frmMain.AOTYPE1 & "00", "WREG" & frmMain.AOTYPE2 & "01", "WREG" & frmMain.AOTYPE3 & "00", "WREG" & frmMain.AOTYPE4 & "00"}, sent.Take(4))
                        Dim block As String = sent(4).Substring(("WREG" & frmMain.SERIALINFOREG).Length)
                        Assert.StartsWith("WREG" & frmMain.SERIALINFOREG, sent(4))
+                       ' The codes replace their own digits: the block keeps its 0x40 bytes and
+                       ' the module's other bytes.
+                       Assert.Equal(128, block.Length)
+                       Assert.Equal("0000", block.Substring(8, 4))
                        Assert.Equal("05", block.Substring(frmMain.BAUDRATEST, 2))
                        Assert.Equal("00", block.Substring(frmMain.DATABITST, 2))
                        Assert.Equal("02", block.Substring(frmMain.PARITYBITST, 2))
