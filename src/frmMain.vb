@@ -34,9 +34,7 @@ Public Class frmMain
     Private wfunc As New functions.wisfuncs
 
     ''' <summary>
-    ''' Offsets and lengths are character positions in the hex reply text. GetModel, GetFirmwareVer,
-    ''' GetserialNumber and the read* functions use the same positions as literals without
-    ''' referencing these, so change both together.
+    ''' Offsets and lengths are character positions in the hex reply text.
     ''' </summary>
     Public Const MODELNAMEST As Integer = 0
     Public Const MODELNAMELN As Integer = 24
@@ -310,7 +308,7 @@ Public Class frmMain
                 str = str.Insert(str.Length, "0")
             End While
         End If
-        str = str.Substring(0, 24)
+        str = str.Substring(MODELNAMEST, MODELNAMELN)
 
         str = wfunc.zaldedorAsciiTostr(str)
         Return str
@@ -326,7 +324,7 @@ Public Class frmMain
                 str = str.Insert(str.Length, "0")
             End While
         End If
-        str = str.Substring(24, 16)
+        str = str.Substring(FIRMWAREST, FIRMWARELN)
         str = wfunc.zaldedorAsciiTostr(str)
         Return str
 
@@ -342,7 +340,7 @@ Public Class frmMain
                 str = str.Insert(str.Length, "0")
             End While
         End If
-        str = str.Substring(52, 16)
+        str = str.Substring(SERIALNUMST, SERIALNUMLN)
         str = wfunc.zaldedorAsciiTostr(str)
         Return str
 
@@ -716,7 +714,7 @@ Public Class frmMain
                 strResult = strResult.Insert(strResult.Length, "0")
             End While
         End If
-        strResult = strResult.Substring(0, 8)
+        strResult = strResult.Substring(0, AOINFOBURNOUTLN)
         strResult = wfunc.strAlignment(strResult, strResult.Length)
         strResult = wfunc.hexStrtoFloatStr(strResult)
         strResult = wfunc.fixpointFloatStr(strResult, 3)
@@ -730,7 +728,7 @@ Public Class frmMain
                 strResult = strResult.Insert(strResult.Length, "0")
             End While
         End If
-        strResult = strResult.Substring(0, 2)
+        strResult = strResult.Substring(AOTYPEST, AOTYPELN)
 
         ' "00" is Volt; "01" and every other code show mA.
         Select Case strResult
@@ -769,7 +767,7 @@ Public Class frmMain
                 strResult = strResult.Insert(strResult.Length, "0")
             End While
         End If
-        strResult = strResult.Substring(0, 2)
+        strResult = strResult.Substring(0, AOINFOBURNOUTENLN)
 
         If strResult = "00" Then
             chk.Checked = False
@@ -802,7 +800,7 @@ Public Class frmMain
                 strResult = strResult.Insert(strResult.Length, "0")
             End While
         End If
-        strResult = strResult.Substring(0, 2)
+        strResult = strResult.Substring(BAUDRATEST, BAUDRATELN)
 
         Select Case strResult
             Case "00"
@@ -834,7 +832,7 @@ Public Class frmMain
                 strResult = strResult.Insert(strResult.Length, "0")
             End While
         End If
-        strResult = strResult.Substring(2, 2)
+        strResult = strResult.Substring(DATABITST, DATABITLN)
 
         Select Case strResult
             Case "00"
@@ -859,7 +857,7 @@ Public Class frmMain
                 strResult = strResult.Insert(strResult.Length, "0")
             End While
         End If
-        strResult = strResult.Substring(4, 2)
+        strResult = strResult.Substring(PARITYBITST, PARITYBITLN)
 
         Select Case strResult
             Case "00"
@@ -887,7 +885,7 @@ Public Class frmMain
                 strResult = strResult.Insert(strResult.Length, "0")
             End While
         End If
-        strResult = strResult.Substring(6, 2)
+        strResult = strResult.Substring(STOPBITST, STOPBITLN)
 
         Select Case strResult
             Case "00"
@@ -911,7 +909,7 @@ Public Class frmMain
                 strResult = strResult.Insert(strResult.Length, "0")
             End While
         End If
-        strResult = strResult.Substring(12, 2)
+        strResult = strResult.Substring(PROTOCOLST, PROTOCOLLN)
 
         Select Case strResult
             Case "00"
@@ -936,15 +934,13 @@ Public Class frmMain
     ''' shows "A". getDeviceAddr reverses it.
     ''' </summary>
     Private Function readDeviceAddr(ByVal str As String, ByRef txtb As TextBox) As String
-        Const subStrSt As Integer = 14
-        Const substrln As Integer = 2
         Dim strResult As String = str
         If strResult = "" Then
             While strResult.Length < 64
                 strResult = strResult.Insert(strResult.Length, "0")
             End While
         End If
-        strResult = strResult.Substring(subStrSt, substrln)
+        strResult = strResult.Substring(DEVICEADDRST, DEVICEADDRLN)
 
         Dim valHex As UInt16
         valHex = CType(Convert.ToInt16(strResult, 16), UInt16)
@@ -983,13 +979,11 @@ Public Class frmMain
 
             '.........................................................................
             'Read Serial Information
-            serialInformation = SendCommand("RREG" & "00400040", -1, -1)
+            serialInformation = SendCommand("RREG" & SERIALINFOREG, -1, -1)
 
 
             ' The block holds two-character hex codes at 0 baud rate, 2 data bits, 4 parity, 6
-            ' stop bits, 12 protocol and 14 device address, matching the *ST constants. "00400040"
-            ' equals SERIALINFOREG and is written inline in WriteModule too, so change them
-            ' together.
+            ' stop bits, 12 protocol and 14 device address, matching the *ST constants.
             readBaudrate(serialInformation, CmbBaudrate)
             readDataBits(serialInformation, CmbDataBit)
             readParityBits(serialInformation, CmbParity)
@@ -1206,28 +1200,28 @@ Public Class frmMain
             ' serialInformation still holds the block read by ReadModuleConfig (0x40 bytes, 128 hex
             ' digits). Each field replaces the two digits at its offset; the rest of the block stays.
             strmode = getBaudrate(CmbBaudrate)
-            serialInformation = serialInformation.Remove(0, 2).Insert(0, strmode)
+            serialInformation = serialInformation.Remove(BAUDRATEST, BAUDRATELN).Insert(BAUDRATEST, strmode)
 
             strmode = getDataBit(CmbDataBit)
-            serialInformation = serialInformation.Remove(2, 2).Insert(2, strmode)
+            serialInformation = serialInformation.Remove(DATABITST, DATABITLN).Insert(DATABITST, strmode)
 
             strmode = getParityBit(CmbParity)
-            serialInformation = serialInformation.Remove(4, 2).Insert(4, strmode)
+            serialInformation = serialInformation.Remove(PARITYBITST, PARITYBITLN).Insert(PARITYBITST, strmode)
 
             strmode = getStopBit(CmbStopBit)
-            serialInformation = serialInformation.Remove(6, 2).Insert(6, strmode)
+            serialInformation = serialInformation.Remove(STOPBITST, STOPBITLN).Insert(STOPBITST, strmode)
 
 
             strmode = getProtocol(CmbProtocol)
-            serialInformation = serialInformation.Remove(12, 2).Insert(12, strmode)
+            serialInformation = serialInformation.Remove(PROTOCOLST, PROTOCOLLN).Insert(PROTOCOLST, strmode)
 
            strmode = getDeviceAddr(TxtStation)
-            serialInformation = serialInformation.Remove(14, 2).Insert(14, strmode)
+            serialInformation = serialInformation.Remove(DEVICEADDRST, DEVICEADDRLN).Insert(DEVICEADDRST, strmode)
 
             strmode = getDeviceMode()
-            serialInformation = serialInformation.Remove(16, 2).Insert(16, strmode)
+            serialInformation = serialInformation.Remove(DEVICEMODEST, DEVICEMODELN).Insert(DEVICEMODEST, strmode)
 
-            strTmp = "WREG" & "00400040" & serialInformation
+            strTmp = "WREG" & SERIALINFOREG & serialInformation
             strTmp = SendCommand(strTmp, -1, -1)
             WaitPort()
 
