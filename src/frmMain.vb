@@ -375,10 +375,10 @@ Public Class frmMain
 
           
             SerialPort1.PortName = strReadPort
-            SerialPort1.BaudRate = CInt(9600)
-            SerialPort1.DataBits = CInt(8)
-            SerialPort1.Parity = CType(System.IO.Ports.Parity.None, System.IO.Ports.Parity)
-            SerialPort1.StopBits = CType(System.IO.Ports.StopBits.One, System.IO.Ports.StopBits)
+            SerialPort1.BaudRate = 9600
+            SerialPort1.DataBits = 8
+            SerialPort1.Parity = Parity.None
+            SerialPort1.StopBits = StopBits.One
             SerialPort1.RtsEnable = True
             Try
                 WaitPort()
@@ -472,11 +472,9 @@ Public Class frmMain
                 ' tsmiExit_Click closes the port before calling this handler, so it is reopened
                 ' here to send the save command.
                 If Not SerialPort1.IsOpen Then SerialPort1.Open()
-                Dim strInput As String = String.Empty
                 ' SVCR saves the current configuration in the module. WriteModule also ends with
                 ' it.
-                strInput = "SVCR"
-                strInput = SendCommand(strInput)
+                SendCommand("SVCR")
                 WaitPort()
                 
             End If
@@ -745,8 +743,7 @@ Public Class frmMain
     End Sub
 
     Private Function GetAOType(ByRef cmb As ComboBox) As String
-        Dim strResult As String = ""
-        strResult = cmb.Text
+        Dim strResult As String = cmb.Text
 
         ' The reverse of ReadAOType: "Volt" gives "00", while "mA" and any other text give "01".
         Select Case strResult
@@ -942,8 +939,7 @@ Public Class frmMain
         End If
         strResult = strResult.Substring(DEVICEADDRST, DEVICEADDRLN)
 
-        Dim valHex As UInt16
-        valHex = CType(Convert.ToInt16(strResult, 16), UInt16)
+        Dim valHex As UInt16 = Convert.ToUInt16(strResult, 16)
         strResult = Convert.ToString(valHex, 16).ToUpper
         txtb.Text = strResult
         Return strResult
@@ -1003,8 +999,7 @@ Public Class frmMain
     ''' Produces the hex text of the control value as a single-precision float.
     ''' </summary>
     Friend Function GetBurnOutValue(ByRef numer As NumericUpDown) As String
-        Dim strResult As String = ""
-        strResult = Convert.ToSingle(numer.Value).ToString
+        Dim strResult As String = Convert.ToSingle(numer.Value).ToString
         strResult = wfunc.FloatToHexStr(strResult)
         Return strResult
     End Function
@@ -1020,8 +1015,7 @@ Public Class frmMain
     End Function
 
     Private Function getBaudrate(ByRef cmb As ComboBox) As String
-        Dim strResult As String = ""
-        strResult = cmb.Text
+        Dim strResult As String = cmb.Text
 
         Select Case strResult
             Case "4800"
@@ -1044,8 +1038,7 @@ Public Class frmMain
     End Function
 
     Private Function getDataBit(ByRef cmb As ComboBox) As String
-        Dim strResult As String = ""
-        strResult = cmb.Text
+        Dim strResult As String = cmb.Text
 
         Select Case strResult
             Case "7"
@@ -1062,8 +1055,7 @@ Public Class frmMain
     End Function
 
     Private Function getParityBit(ByRef cmb As ComboBox) As String
-        Dim strResult As String = ""
-        strResult = cmb.Text
+        Dim strResult As String = cmb.Text
 
         Select Case strResult
             Case "None"
@@ -1080,8 +1072,7 @@ Public Class frmMain
     End Function
 
     Private Function getStopBit(ByRef cmb As ComboBox) As String
-        Dim strResult As String = ""
-        strResult = cmb.Text
+        Dim strResult As String = cmb.Text
 
         Select Case strResult
             Case "1"
@@ -1097,8 +1088,7 @@ Public Class frmMain
     End Function
 
     Private Function getProtocol(ByRef cmb As ComboBox) As String
-        Dim strResult As String = ""
-        strResult = cmb.Text
+        Dim strResult As String = cmb.Text
 
         Select Case strResult
             Case "ZALDEDOR ASCII"
@@ -1163,34 +1153,19 @@ Public Class frmMain
     ''' returning "", not by throwing.
     ''' </summary>
     Private Function WriteModule() As Boolean
-        Dim strwr As String
-        Dim strin As String
         Dim strmode As String
-        Dim strTmp As String
         Try
 
-            strTmp = ""
-            strmode = ""
-
-            strin = GetAOType(cmbType1)
-
-            strTmp = "WREG" & AOTYPE1 & strin
-            strTmp = SendCommand(strTmp, -1, -1)
+            SendCommand("WREG" & AOTYPE1 & GetAOType(cmbType1), -1, -1)
             WaitPort()
 
-            strin = GetAOType(cmbType2)
-            strTmp = "WREG" & AOTYPE2 & strin
-            strTmp = SendCommand(strTmp, -1, -1)
+            SendCommand("WREG" & AOTYPE2 & GetAOType(cmbType2), -1, -1)
             WaitPort()
 
-            strin = GetAOType(cmbType3)
-            strTmp = "WREG" & AOTYPE3 & strin
-            strTmp = SendCommand(strTmp, -1, -1)
+            SendCommand("WREG" & AOTYPE3 & GetAOType(cmbType3), -1, -1)
             WaitPort()
 
-            strin = GetAOType(cmbType4)
-            strTmp = "WREG" & AOTYPE4 & strin
-            strTmp = SendCommand(strTmp, -1, -1)
+            SendCommand("WREG" & AOTYPE4 & GetAOType(cmbType4), -1, -1)
             WaitPort()
             '............................................................................................................................
             'Write Serial Information
@@ -1221,35 +1196,25 @@ Public Class frmMain
             strmode = getDeviceMode()
             serialInformation = serialInformation.Remove(DEVICEMODEST, DEVICEMODELN).Insert(DEVICEMODEST, strmode)
 
-            strTmp = "WREG" & SERIALINFOREG & serialInformation
-            strTmp = SendCommand(strTmp, -1, -1)
+            SendCommand("WREG" & SERIALINFOREG & serialInformation, -1, -1)
             WaitPort()
 
             ' All four burnout enables are always written as "00". GetBurnOutEn(0) does not look
             ' at any checkbox.
-            strwr = GetBurnOutEn(0)
-            strTmp = "WREG" & AOINFOBURNOUTEN1 & strwr
-            strTmp = SendCommand(strTmp, -1, -1)
+            SendCommand("WREG" & AOINFOBURNOUTEN1 & GetBurnOutEn(0), -1, -1)
             WaitPort()
 
-            strwr = GetBurnOutEn(0)
-            strTmp = "WREG" & AOINFOBURNOUTEN2 & strwr
-            strTmp = SendCommand(strTmp, -1, -1)
+            SendCommand("WREG" & AOINFOBURNOUTEN2 & GetBurnOutEn(0), -1, -1)
             WaitPort()
 
-            strwr = GetBurnOutEn(0)
-            strTmp = "WREG" & AOINFOBURNOUTEN3 & strwr
-            strTmp = SendCommand(strTmp, -1, -1)
+            SendCommand("WREG" & AOINFOBURNOUTEN3 & GetBurnOutEn(0), -1, -1)
             WaitPort()
 
-            strwr = GetBurnOutEn(0)
-            strTmp = "WREG" & AOINFOBURNOUTEN4 & strwr
-            strTmp = SendCommand(strTmp, -1, -1)
+            SendCommand("WREG" & AOINFOBURNOUTEN4 & GetBurnOutEn(0), -1, -1)
             WaitPort()
             '...................................................................................
-            strTmp = "SVCR"
             ' SVCR comes last so the module saves the values written above.
-            strTmp = SendCommand(strTmp, -1, -1)
+            SendCommand("SVCR", -1, -1)
             WaitPort()
 
             Return True
@@ -1529,9 +1494,7 @@ Public Class frmMain
     Private Function rebootModule() As Boolean
 
         Try
-            Dim strInput As String
-            strInput = "RSTSYS"
-            strInput = SendCommand(strInput, -1, -1)
+            Dim strInput As String = SendCommand("RSTSYS", -1, -1)
             WaitPort()
             If strInput = "OK" Then
                 If SerialPort1.IsOpen = True Then
@@ -1557,9 +1520,8 @@ Public Class frmMain
             Case 0
                 If rbFormWr = False Then
 
-                    Dim rebootstr As MsgBoxResult
-                    rebootstr = CType(MessageBox.Show("Reboot module was complete.", _
-                                     "Information", MessageBoxButtons.OK, MessageBoxIcon.Information), MsgBoxResult)
+                    MessageBox.Show("Reboot module was complete.", _
+                                     "Information", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     ShowTssl("")
 
                 End If
