@@ -41,7 +41,7 @@ Public Class frmMain
     Public Const FIRMWAREST As Integer = 24
     Public Const FIRMWARELN As Integer = 16
     Public Const HARDWAREST As Integer = 40
-    Public Const HAEDWARELN As Integer = 12
+    Public Const HARDWARELN As Integer = 12
     Public Const SERIALNUMST As Integer = 52
     Public Const SERIALNUMLN As Integer = 16
     Public Const AOINFOBURNOUTENLN As Integer = 2
@@ -200,7 +200,7 @@ Public Class frmMain
             Try
                 ' If this lookup throws, the error box is shown and the scan goes on with the
                 ' matches found before the failure.
-                keyTmp = Registry.LocalMachine.OpenSubKey("HARDWARE\\DEVICEMAP\\SERIALCOMM")
+                keyTmp = Registry.LocalMachine.OpenSubKey("HARDWARE\DEVICEMAP\SERIALCOMM")
                 For Each dField In keyTmp.GetValueNames()
                     If dField.Contains("\Device\USBSER") Then
                         'Add USB Name to Collection Available
@@ -1611,7 +1611,7 @@ Public Class frmMain
         Reboot(rbFormWr)
     End Sub
 
-    Private Sub tmsiAOTest_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiAOTest.Click
+    Private Sub tsmiAOTest_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiAOTest.Click
         If toolMenuEnable = True Then
             ' Here the gate is cleared only when a window actually opens. The scaling and
             ' monitoring handlers clear it before the limit check.
@@ -1625,7 +1625,7 @@ Public Class frmMain
     End Sub
 
    
-    Private Sub tmsiAOScaling_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiAOScaling.Click
+    Private Sub tsmiAOScaling_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiAOScaling.Click
         If toolMenuEnable = True Then
             toolMenuEnable = False
             If m_frmAOScaleCnt < MAXAOSCALESTANCE Then
@@ -1636,7 +1636,7 @@ Public Class frmMain
         End If
     End Sub
 
-    Private Sub tmsiAOMonitoring_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiAOMonitoring.Click
+    Private Sub tsmiAOMonitoring_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiAOMonitoring.Click
         If toolMenuEnable = True Then
             toolMenuEnable = False
             If m_frmAOMonitorCnt < MAXAOMONITORSTANCE Then

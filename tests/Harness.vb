@@ -165,7 +165,7 @@ Friend Class StandIn
         If prepared Then Return
         prepared = True
         Using New StandIn("COM3", "COM4")
-            Microsoft.Win32.Registry.LocalMachine.OpenSubKey("HARDWARE\\DEVICEMAP\\SERIALCOMM").GetValueNames()
+            Microsoft.Win32.Registry.LocalMachine.OpenSubKey("HARDWARE\DEVICEMAP\SERIALCOMM").GetValueNames()
         End Using
     End Sub
 End Class
